@@ -12,7 +12,7 @@ Module modGeneral
     ' Declare Variables for Application Paths
     Public gstrAppPath As String = System.Windows.Forms.Application.StartupPath
     Public gstrAppDataPath As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-    Public gstrIniFilePath As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
+    Public gstrIniFilePath As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Microsoft\Crypto\KnsSurakshit\KnsSurakshit.ini"
     Public gstrHistoryFilePath As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
     Public gstrSystem32Path As String = System.Environment.GetFolderPath(Environment.SpecialFolder.System)
     Public gstrAdultSitesDomainList As String
