@@ -86,7 +86,7 @@ Public Class frmParents
 		SaveFileDialog1.Title = "Download Last 7 Days Histroy"
 		SaveFileDialog1.Filter = "Text File (*.txt)|*.txt"
 		SaveFileDialog1.FilterIndex = 1
-		SaveFileDialog1.ShowDialog()
+		If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 		strFilePath = ""
 		strFilePath = SaveFileDialog1.FileName
 

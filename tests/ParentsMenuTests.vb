@@ -54,7 +54,7 @@ Public Class ParentsMenuTests
     End Sub
 
     <Fact>
-    Public Sub DownloadHistoryWritesTheLastSevenDaysOldestFirstAndNothingForABlankName()
+    Public Sub DownloadHistoryWritesTheLastSevenDaysOldestFirstAndNothingWhenCancelled()
         For Each daysAgo In {0, 6, 7}
             File.WriteAllText(HistoryFile(daysAgo), "day " & daysAgo & vbCrLf)
         Next
@@ -65,18 +65,16 @@ Public Class ParentsMenuTests
         Using AnswerWindows(Sub(dialog) SaveAs(dialog, target))
             ClickDownloadHistory(parents)
         End Using
-        parents.Close()
         Assert.Equal({"day 6", "", "day 0", ""}, File.ReadAllLines(target))
 
+        File.WriteAllText(target, "kept")
         Dim filesBefore = Directory.GetFiles(gstrHistoryFilePath)
-        parents = New frmParents
-        parents.Show()
         Using AnswerWindows(Sub(dialog) dialog.Close())
             ClickDownloadHistory(parents)
         End Using
         parents.Close()
         Assert.Equal(filesBefore, Directory.GetFiles(gstrHistoryFilePath))
-        Assert.Equal({"day 6", "", "day 0", ""}, File.ReadAllLines(target))
+        Assert.Equal("kept", File.ReadAllText(target))
     End Sub
 
     Private Shared Sub ClickDownloadHistory(parents As frmParents)
