@@ -230,20 +230,20 @@ Module modGeneral
         gblnIsNewVersionAvailable = False
         On Error GoTo 1
         Dim strCurrentVersion As String
-        strCurrentVersion = Application.ProductVersion.Replace(".", "")
+        strCurrentVersion = Application.ProductVersion
         Dim strServerVersion As String
         If System.IO.File.Exists(gstrAppDataPath & "\Microsoft\Crypto\KnsSurakshit\version.txt") Then
             System.IO.File.Delete(gstrAppDataPath & "\Microsoft\Crypto\KnsSurakshit\version.txt")
         End If
         My.Computer.Network.DownloadFile("ftp://updates.example/download/winversion/version.txt", gstrAppDataPath & "\Microsoft\Crypto\KnsSurakshit\version.txt", "update_user", "YOUR_FTP_PASSWORD")
         strServerVersion = GetContentOfFile(gstrAppDataPath & "\Microsoft\Crypto\KnsSurakshit\version.txt")
-        strServerVersion = Trim(strServerVersion.Replace(".", ""))
+        strServerVersion = Trim(strServerVersion)
         strServerVersion = Trim(strServerVersion.Replace(vbCr, "").Replace(vbLf, "").Replace(" ", ""))
         If strServerVersion = "" Then
             gblnIsNewVersionAvailable = False
         ElseIf strCurrentVersion = strServerVersion Then
             gblnIsNewVersionAvailable = False
-        ElseIf Val(strCurrentVersion) < Val(strServerVersion) Then
+        ElseIf New Version(strCurrentVersion) < New Version(strServerVersion) Then
             gblnIsNewVersionAvailable = True
         Else
             Exit Sub

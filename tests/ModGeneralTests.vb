@@ -26,10 +26,12 @@ Public Class ModGeneralTests
         FreshDataFolder()
         Dim served = Environment.GetEnvironmentVariable("UPDATE_SERVER_FOLDER") & "/download/winversion/version.txt"
         Dim current As String = GetType(frmParents).Assembly.GetCustomAttribute(Of AssemblyInformationalVersionAttribute)().InformationalVersion
-        For Each version In {current & ".1", current, Nothing}
+        Dim parts = current.Split("."c)
+        Dim higherMinor = parts(0) & "." & (CInt(parts(1)) + 1)
+        For Each version In {current & ".1", higherMinor, current, CInt(parts(0)) - 1 & ".99.99", Nothing}
             If version Is Nothing Then File.Delete(served) Else File.WriteAllText(served, version & vbCrLf)
             CheckForNewVersionAvailable()
-            Assert.Equal(version = current & ".1", gblnIsNewVersionAvailable)
+            Assert.Equal(version = current & ".1" OrElse version = higherMinor, gblnIsNewVersionAvailable)
         Next
     End Sub
 
