@@ -237,7 +237,6 @@ Module modGeneral
         End If
         My.Computer.Network.DownloadFile("ftp://updates.example/download/winversion/version.txt", gstrAppDataPath & "\Microsoft\Crypto\KnsSurakshit\version.txt", "update_user", "YOUR_FTP_PASSWORD")
         strServerVersion = GetContentOfFile(gstrAppDataPath & "\Microsoft\Crypto\KnsSurakshit\version.txt")
-        strServerVersion = Trim(strServerVersion)
         strServerVersion = Trim(strServerVersion.Replace(vbCr, "").Replace(vbLf, "").Replace(" ", ""))
         If strServerVersion = "" Then
             gblnIsNewVersionAvailable = False
