@@ -23,8 +23,10 @@ Public Class StartTests
     Public Sub StartRecordsTheChosenSiteAndTheParentsMenuShowsTheSavedSettings()
         FreshDataFolder()
         gstrAdminPwd = "secret"
-        gstrArrBW = Enumerable.Range(1, 9).Select(Function(n) "block" & n & ".example").ToArray()
-        gstrArrFW = Enumerable.Range(1, 9).Select(Function(n) "fav" & n & ".example").ToArray()
+        Dim blocked = Enumerable.Range(1, 9).Select(Function(n) "block" & n & ".example").ToArray()
+        Dim favourites = Enumerable.Range(1, 9).Select(Function(n) "fav" & n & ".example").ToArray()
+        gstrArrBW = blocked
+        gstrArrFW = favourites
         gblnArrShowAddressbar = False
         SetDetails()
         gstrAdminPwd = ""
@@ -50,8 +52,8 @@ Public Class StartTests
             modMain.Main()
         End Using
         Dim expected As New List(Of String) From {"secret"}
-        expected.AddRange(Enumerable.Range(1, 9).Select(Function(n) "block" & n & ".example"))
-        expected.AddRange(Enumerable.Range(1, 9).Select(Function(n) "fav" & n & ".example"))
+        expected.AddRange(blocked)
+        expected.AddRange(favourites)
         expected.Add("False")
         Assert.Equal(expected, shown)
         Assert.EndsWith(" --> fav3.example", File.ReadAllLines(HistoryFile(0)).Last())
