@@ -149,11 +149,11 @@ Module modGeneral
 
     Public Sub FillIEWindowsIds(ByRef strIEWindowsIds As String())
         Dim intCount As Integer
-        Dim lngProcessCount As Integer
+        Dim intProcessCount As Integer
         Dim oProcesses As Process() = Process.GetProcessesByName("iexplore")
-        lngProcessCount = oProcesses.Count
+        intProcessCount = oProcesses.Count
         intCount = 0
-        If lngProcessCount > 0 Then
+        If intProcessCount > 0 Then
             For Each p As Process In oProcesses
                 If p.MainWindowHandle <> IntPtr.Zero Then
                     ReDim Preserve strIEWindowsIds(intCount)
