@@ -176,7 +176,7 @@ Module modGeneral
             For i = 0 To UBound(strIEWindows)
                 If strIEWindows(i) <> "" Then
                     additionalPopupWindow = CLng(strIEWindows(i))
-                    If IsNewPID(additionalPopupWindow) Then
+                    If IsNewWindowId(additionalPopupWindow) Then
                         SendMessage(additionalPopupWindow, WM_CLOSE, 0, 0)
                     End If
                 End If
@@ -184,10 +184,10 @@ Module modGeneral
         End If
     End Sub
 
-    Private Function IsNewPID(ByVal pId As Long) As Boolean
+    Private Function IsNewWindowId(ByVal lngWindowId As Long) As Boolean
         If gstrOLDOpenIEWindows IsNot Nothing Then
             For i As Integer = 0 To UBound(gstrOLDOpenIEWindows)
-                If pId = CLng(gstrOLDOpenIEWindows(i)) Then
+                If lngWindowId = CLng(gstrOLDOpenIEWindows(i)) Then
                     Return False
                 End If
             Next
